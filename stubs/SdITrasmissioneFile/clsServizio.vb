@@ -8,15 +8,15 @@ Imports IVAPeriodica2019
 Public Class clsServizio
     Implements sdiIVALI.SdITrasmissioneFile, sdiIVALITest.SdITrasmissioneFile
 
-    ''' <summary>Names of the files received; IDFile is the position plus one.</summary>
-    Private ReadOnly lFile As New List(Of String)
+    ''' <summary>Files received; IDFile is the position plus one.</summary>
+    Private ReadOnly lFile As New List(Of File_Type)
 
     Public Function Trasmetti(request As TrasmettiRequest) As TrasmettiResponse Implements sdiIVALI.SdITrasmissioneFile.Trasmetti, sdiIVALITest.SdITrasmissioneFile.Trasmetti
         Dim oRisposta As New RispostaFile_Type With {.DataOraRicezione = Now}
         If request.file?.File Is Nothing OrElse request.file.File.Length = 0 Then
             oRisposta.Errore = "EI01"
         Else
-            lFile.Add(request.file.NomeFile)
+            lFile.Add(request.file)
             oRisposta.IDFile = lFile.Count.ToString()
         End If
         Return New TrasmettiResponse With {.rispostaFile = oRisposta}
@@ -27,7 +27,7 @@ Public Class clsServizio
         Dim nIndice As Integer
         Dim oRisposta As New RispostaEsito_Type With {.Esito = "SF03"}
         If Integer.TryParse(sIDFile, nIndice) AndAlso nIndice >= 1 AndAlso nIndice <= lFile.Count Then
-            Dim oRicevuta As XElement = <Ricevuta><IDFile><%= sIDFile %></IDFile><NomeFile><%= lFile(nIndice - 1) %></NomeFile></Ricevuta>
+            Dim oRicevuta As XElement = <Ricevuta><IDFile><%= sIDFile %></IDFile><NomeFile><%= lFile(nIndice - 1).NomeFile %></NomeFile></Ricevuta>
             oRisposta.Esito = "SF02"
             oRisposta.Notifica = New Notifica_Type With {.NomeFile = "Ricevuta_" & sIDFile & ".xml", .File = Encoding.UTF8.GetBytes(oRicevuta.ToString())}
         End If
