@@ -11,29 +11,23 @@ Module modMain
         End If
 
         Try
+            Dim oServizio As sdiIVALI.SdITrasmissioneFile = Nothing
+            Dim oServizioTest As sdiIVALITest.SdITrasmissioneFile = Nothing
+            If bTest Then
+                oServizioTest = New ChannelFactory(Of sdiIVALITest.SdITrasmissioneFile)("*").CreateChannel()
+            Else
+                oServizio = New ChannelFactory(Of sdiIVALI.SdITrasmissioneFile)("*").CreateChannel()
+            End If
+
             If args(0) = "trasmetti" Then
                 Dim oRichiesta As New TrasmettiRequest With {.file = New File_Type With {.NomeFile = Path.GetFileName(args(1)), .File = File.ReadAllBytes(args(1))}}
-                Dim oRisposta As RispostaFile_Type
-                If bTest Then
-                    Dim oServizio As sdiIVALITest.SdITrasmissioneFile = New ChannelFactory(Of sdiIVALITest.SdITrasmissioneFile)("*").CreateChannel()
-                    oRisposta = oServizio.Trasmetti(oRichiesta).rispostaFile
-                Else
-                    Dim oServizio As sdiIVALI.SdITrasmissioneFile = New ChannelFactory(Of sdiIVALI.SdITrasmissioneFile)("*").CreateChannel()
-                    oRisposta = oServizio.Trasmetti(oRichiesta).rispostaFile
-                End If
+                Dim oRisposta As RispostaFile_Type = If(bTest, oServizioTest.Trasmetti(oRichiesta), oServizio.Trasmetti(oRichiesta)).rispostaFile
                 Console.WriteLine("IDFile: " & oRisposta.IDFile)
                 Console.WriteLine("DataOraRicezione: " & oRisposta.DataOraRicezione)
                 Console.WriteLine("Errore: " & oRisposta.Errore)
             Else
                 Dim oRichiesta As New EsitoRequest With {.esito = New Esito_Type With {.IDFile = args(1)}}
-                Dim oRisposta As RispostaEsito_Type
-                If bTest Then
-                    Dim oServizio As sdiIVALITest.SdITrasmissioneFile = New ChannelFactory(Of sdiIVALITest.SdITrasmissioneFile)("*").CreateChannel()
-                    oRisposta = oServizio.Esito(oRichiesta).rispostaEsito
-                Else
-                    Dim oServizio As sdiIVALI.SdITrasmissioneFile = New ChannelFactory(Of sdiIVALI.SdITrasmissioneFile)("*").CreateChannel()
-                    oRisposta = oServizio.Esito(oRichiesta).rispostaEsito
-                End If
+                Dim oRisposta As RispostaEsito_Type = If(bTest, oServizioTest.Esito(oRichiesta), oServizio.Esito(oRichiesta)).rispostaEsito
                 Console.WriteLine("Esito: " & oRisposta.Esito)
                 Console.WriteLine("Errore: " & oRisposta.Errore)
                 If oRisposta.Notifica IsNot Nothing Then
