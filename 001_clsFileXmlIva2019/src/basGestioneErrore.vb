@@ -10,9 +10,9 @@ Module basGestioneErrore
 
         Try
             ' This error number is taken as the data server being offline, so the user is only
-            ' warned, nothing is reported, and the result stays "N".
+            ' warned (unless SenzaMessaggio), nothing is reported, and the result stays "N".
             If Numero = -2147467259 Then
-                MsgBox("Attenzione il server dati non è più in linea. Il programma verrà chiuso. (" & Dadove & " " & Descrizione & ").", MsgBoxStyle.Exclamation, "Errore di rete o disco")
+                If Not SenzaMessaggio Then MsgBox("Attenzione il server dati non è più in linea. Il programma verrà chiuso. (" & Dadove & " " & Descrizione & ").", MsgBoxStyle.Exclamation, "Errore di rete o disco")
                 RispostaErrore = "N"
             Else
 
@@ -31,7 +31,7 @@ Module basGestioneErrore
             End If
         Catch ex As Exception
             ' A failure while reporting leaves the result at "N".
-            MsgBox("Errore imprevisto.", MsgBoxStyle.Critical, "Controllo:")
+            If Not SenzaMessaggio Then MsgBox("Errore imprevisto.", MsgBoxStyle.Critical, "Controllo:")
         End Try
 
         Return RispostaErrore
